@@ -286,6 +286,7 @@ Public Class Form3
 
             Me.Close()
             Form1.Show()
+            Exit Sub    ' The form is gone, so the press is not passed on.
 
         End If
     

@@ -43,10 +43,6 @@ Partial Class Form4
         Me.Button1.Text = "前十"
         Me.Button1.UseVisualStyleBackColor = False
         '
-        'ToolTip1
-        '
-        Me.ToolTip1.BackColor = System.Drawing.Color.Transparent
-        '
         'Label1
         '
         Me.Label1.AutoSize = True

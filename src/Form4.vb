@@ -287,6 +287,7 @@ Public Class Form4
             End Try
             Me.Close()
             Form1.Show()
+            Exit Sub    ' The form is gone, so the press is not passed on.
         End If
         MyBase.WndProc(m)
     End Sub

@@ -157,7 +157,6 @@ Start:              myInt(i) = (Rnd() * (myEnd - myB) + myB)
                         myTotal = myTotal + 1   '总数加1
                         myWord(z) = mySheet.Cells(myInt(i), myE).value
                         myDate(z) = mySheet.Cells(myInt(i), dMo).value
-                        iTotal = iTotal + myWord(z).Length
                         myColor(z) = True
                         t = 1
                         ' An empty word cell means the row continues the entry above it. The loop
@@ -168,6 +167,7 @@ Start:              myInt(i) = (Rnd() * (myEnd - myB) + myB)
                             myDate(z) = mySheet.Cells(myInt(i) - t, dMo).value
                             t = t + 1
                         Loop
+                        iTotal = iTotal + myWord(z).Length
                         t = 1
                         myExpl(z) = ""
                         Do While t <= myC(0)
