@@ -92,6 +92,11 @@ Public Class Form3
 
         List_next10()
 
+        If myCnt > myTotal Then
+            Button2.Enabled = False
+            Button3.Enabled = False
+        End If
+
     End Sub
 
     Public Sub List_next10()
@@ -151,6 +156,7 @@ Public Class Form3
             Catch ex As Exception
                 MsgBox("请检查你的电子表格文件，标记栏上有字符串")
                 Me.Close()
+                Exit While
             End Try
 
         End While
@@ -273,7 +279,7 @@ Public Class Form3
         ' closes the workbook, then returns to Form1.
         If m.Msg = &HA1 And m.WParam = 20 Then
 
-            ' Save errors are swallowed so the window still closes.
+            ' A save error is shown, and the window still closes.
             Try
                 myBook.Save()
                 myBook.Close()
@@ -281,7 +287,7 @@ Public Class Form3
                 mySheet = Nothing
                 myBook = Nothing
             Catch ex As Exception
-
+                MsgBox("电子表格文件保存失败，请核实！" & ex.Message)
             End Try
 
             Me.Close()

@@ -72,6 +72,9 @@ Public Class Form4
         Button1.Enabled = False
         Me.Label1.Text = myString
         List_next10()
+        If myCnt > myTotal Then
+            Button2.Enabled = False
+        End If
     End Sub
 
     Sub List_next10()
@@ -170,8 +173,9 @@ Public Class Form4
         Dim ix As Integer
         t = sender.tag
         ix = t - Fix((t - 1) / 10) * 10
-        ' Taking focus puts the meaning back, hiding a word that was peeked.
+        ' Taking focus puts the meaning back, hiding a word that was peeked, and starts ss afresh.
         bE(ix).Text = myExpl(t)
+        ss = ""
         ToolTip1.SetToolTip(bE(ix), "偷看这个单词")
     End Sub
 
@@ -200,8 +204,8 @@ Public Class Form4
             End If
             tC(ix).ForeColor = Color.Blue
         Else                '字符串不同
-            ' ss is empty when nothing was typed since the last Enter or auto-advance. Just
-            ' passing through a box never marks the word wrong.
+            ' ss is empty when nothing was typed since this box took focus. Just passing
+            ' through a box never marks the word wrong.
             If ss.Length > 0 Then   '不是空字符串
                 mySheet.Cells(myInt(t), myF).value = 1
                 mySheet.Cells(myInt(t), dMo).value = Now
@@ -275,8 +279,8 @@ Public Class Form4
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         ' 0xA1 with hit-test 20 is a left press on the title-bar close box. The workbook is saved
-        ' and closed before Form1 is shown again, and any failure there is ignored so the form
-        ' still closes.
+        ' and closed before Form1 is shown again. A failure there is shown, and the form still
+        ' closes.
         If m.Msg = &HA1 And m.WParam = CType(20, IntPtr) Then
             Try
                 myBook.Save()
@@ -284,6 +288,7 @@ Public Class Form4
                 mySheet = Nothing
                 myBook = Nothing
             Catch ex As Exception
+                MsgBox("电子表格文件保存失败，请核实！" & ex.Message)
             End Try
             Me.Close()
             Form1.Show()

@@ -54,7 +54,7 @@ Module Module1
     Function get_Excel_define_file() As Integer    '获取表格定义文件
         Dim i As Integer '计数器
         Dim tmpNor As String    '保存每行一维临时数据
-        Dim sr As IO.StreamReader   '定义文件读入变量
+        Dim sr As IO.StreamReader = Nothing   '定义文件读入变量
         Dim tmpA As Array      '保存每一维临时分解数组
         Try
             iTotal = 0  '初始化句子累计长度为0
@@ -103,6 +103,7 @@ Module Module1
             sr.Close()
             get_Excel_define_file = 1
         Catch ex As Exception
+            If sr IsNot Nothing Then sr.Close()
             MsgBox("电子表格说明文档错误，请核实！")
             get_Excel_define_file = 0
             Exit Function
@@ -256,7 +257,7 @@ Start:              myInt(i) = (Rnd() * (myEnd - myB) + myB)
         Try
             '这里要注意，选择查询的关键字，有可能是单词或短语，也可能是句子，该怎么区分呢
             '如果有空格，并且大于256个字符，则cn字典的查询是失败的
-            dictURI = "http://dict.cn/ws.php?utf8=true&q=" & myWord(j).Trim    '构造查询url
+            dictURI = "http://dict.cn/ws.php?utf8=true&q=" & Uri.EscapeDataString(myWord(j).Trim)    '构造查询url
             Dim xs As New XmlReaderSettings
             xs.DtdProcessing = DtdProcessing.Prohibit   '禁止DTD，防止外部实体
             Using xr As XmlReader = XmlReader.Create(dictURI, xs)

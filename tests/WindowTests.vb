@@ -36,7 +36,7 @@ Public Class WindowTests
     <Fact>
     Sub BadDefinitionFileOrWorkbookGivesMessageAndNoWindow()
         Dim pf = MakeBook(5)
-        Dim bad = IO.Path.Combine(Dir, "bad.txt")  'the reader of a bad file is left open
+        Dim bad = IO.Path.Combine(Dir, "bad.txt")
         IO.File.WriteAllLines(bad, IO.File.ReadAllLines(pf).Take(5))
         Assert.Equal("电子表格说明文档错误，请核实！", Start(bad, 1, 5))
         IO.File.Delete(Book)
@@ -162,5 +162,17 @@ Public Class WindowTests
         Assert.Equal(Color.Red, bE(1).ForeColor)
         PressCloseBox(Forms.Form4)
         Assert.Equal(1.0, Cell(1, 4))
+    End Sub
+
+    <Fact>
+    Sub DictationLettersTypedInOneBoxDoNotCarryToTheNext()
+        Start(MakeBook(4, Sub(ws) ws.Cell(3, 1).Value = "cat"), 1, 4, dictation:=True)
+        tC(1).Focus()
+        Type(tC(1), "c")
+        tC(2).Focus()
+        tC(3).Focus()
+        Assert.Equal({Color.Red, Color.Blue}, {bE(1).ForeColor, bE(2).ForeColor})
+        Type(tC(3), "cat")
+        Assert.True(tC(4).Focused)
     End Sub
 End Class
