@@ -190,8 +190,7 @@ Public Class Form4
         ' With no recorded date, t2 starts above iMo, so a correct answer always clears the mark.
         t2 = iMo + 1
         If myDate(t) <> "" Then
-            Dim myValue = DateTime.Parse(myDate(t))
-            t2 = DetermineNumberofDays(myValue)
+            t2 = DetermineNumberofDays(DateTime.Parse(myDate(t)))
         End If
 
         If t1 = 0 Then      '字符串相同
@@ -220,7 +219,6 @@ Public Class Form4
     Private Sub TextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         Dim t As Integer
         Dim ix As Integer
-        Dim iLen As Integer
         t = sender.tag
         ix = t - Fix((t - 1) / 10) * 10
         If e.KeyChar = ControlChars.Cr Then
@@ -249,8 +247,7 @@ Public Class Form4
                 ss = ss & e.KeyChar
             ElseIf e.KeyChar = ControlChars.Back Then
                 If ss.Length > 0 Then
-                    iLen = ss.Length - 1
-                    ss = Mid(ss, 1, iLen)
+                    ss = Mid(ss, 1, ss.Length - 1)
                 Else
                     ss = ""
                 End If
@@ -281,7 +278,7 @@ Public Class Form4
         ' 0xA1 with hit-test 20 is a left press on the title-bar close box. The workbook is saved
         ' and closed before Form1 is shown again. A failure there is shown, and the form still
         ' closes.
-        If m.Msg = &HA1 And m.WParam = CType(20, IntPtr) Then
+        If m.Msg = &HA1 And m.WParam = 20 Then
             Try
                 myBook.Save()
                 myBook.Close()

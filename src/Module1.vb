@@ -220,14 +220,10 @@ Start:              myInt(i) = (Rnd() * (myEnd - myB) + myB)
     '字符串模糊比较
     Function intStrComp(ByRef myStr1 As String, ByRef myStr2 As String) As Integer  '比较时不考虑多个空格等问题
         Dim i As Integer    '计数器
-        Dim tmp1 As String  '用于拆分字符
-        Dim tmp2 As String  '用于拆分字符
         Dim myS1 As String = ""  '用于保存比较字符串1
         Dim myS2 As String = ""  '用于保存比较字符串2
-        tmp1 = myStr1
-        tmp2 = myStr2
-        Dim myStr1a() As String = Split(tmp1, " ")
-        Dim myStr2a() As String = Split(tmp2, " ")
+        Dim myStr1a() As String = Split(myStr1, " ")
+        Dim myStr2a() As String = Split(myStr2, " ")
         For i = 0 To myStr1a.Length - 1   '此方法可用于单词和句子的模糊比较
             If myStr1a(i) <> "" Then myS1 = myS1 & " " & Trim(myStr1a(i))
         Next i
