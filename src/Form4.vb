@@ -182,19 +182,19 @@ Public Class Form4
     Private Sub TextBox_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim t As Integer
         Dim ix As Integer
-        Dim t1 As Integer
-        Dim t2 As Integer
+        Dim iComp As Integer
+        Dim myDay As Integer
         t = sender.tag
         ix = t - Fix((t - 1) / 10) * 10
-        t1 = intStrComp(tC(ix).Text, myWord(t))
-        ' With no recorded date, t2 starts above iMo, so a correct answer always clears the mark.
-        t2 = iMo + 1
+        iComp = intStrComp(tC(ix).Text, myWord(t))
+        ' With no recorded date, myDay starts above iMo, so a correct answer always clears the mark.
+        myDay = iMo + 1
         If myDate(t) <> "" Then
-            t2 = DetermineNumberofDays(DateTime.Parse(myDate(t)))
+            myDay = DetermineNumberofDays(DateTime.Parse(myDate(t)))
         End If
 
-        If t1 = 0 Then      '字符串相同
-            If t2 >= iMo Then         '高亮
+        If iComp = 0 Then      '字符串相同
+            If myDay >= iMo Then         '高亮
                 mySheet.Cells(myInt(t), myF).value = 0
                 mySheet.Cells(myInt(t), dMo).value = ""
                 myColor(t) = False
@@ -294,7 +294,7 @@ Public Class Form4
         MyBase.WndProc(m)
     End Sub
 
-    Private Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         List_next10()
         ' After List_next10, myCnt is past myTotal only when the final item is already on screen.
         If myCnt > myTotal Then
@@ -306,14 +306,14 @@ Public Class Form4
     Private Sub pS_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim t As Integer
         Dim ix As Integer
-        Dim i As Integer
+        Dim nRc As Integer
         t = sender.Tag
         Try
-            i = PlaySound(t)
+            nRc = PlaySound(t)
         Catch ex As Exception
         End Try
-        ' A failed or throwing PlaySound leaves i at 0 and hides that speaker icon.
-        If i = 0 Then
+        ' A failed or throwing PlaySound leaves nRc at 0 and hides that speaker icon.
+        If nRc = 0 Then
             ix = t - Fix((t - 1) / 10) * 10
             pS(ix).Visible = False
         End If
