@@ -152,7 +152,7 @@ Start:              myInt(i) = (Rnd() * (myEnd - myB) + myB)
             ' When only unmastered rows are wanted, z packs the matching rows to the front of the
             ' arrays. myInt(z) is overwritten only where z is not past i, so no unread row number
             ' is lost.
-            Do While i <= iED - iBG + 1  '一直循环到myL个生成随机数，其中会有排除冲突随机数的循环
+            Do While i <= myL  '一直循环到myL个生成随机数，其中会有排除冲突随机数的循环
                 If bCB3 = True Then
                     If mySheet.Cells(myInt(i), myF).value = "1" Then    '2010年8月26日新增设置
                         myTotal = myTotal + 1   '总数加1
