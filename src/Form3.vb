@@ -199,29 +199,27 @@ Public Class Form3
 
     End Sub
     Private Sub bc_click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim myCnt1 As Integer
-        Dim myCnt As Integer
+        Dim iSlot As Integer
+        Dim iWord As Integer
 
         Dim myDay As Integer
 
-        ' This local myCnt hides the shared paging cursor, so marking a word does not move the
-        ' page.
-        myCnt = sender.tag
+        iWord = sender.tag
         ' Converts the absolute word index to its on-screen slot 1..10, e.g. word 23 gives 23 -
         ' Fix(22/10)*10 = 3. The same formula appears in bC_MouseEnter and pS_Click.
-        myCnt1 = myCnt - Fix((myCnt - 1) / 10) * 10
+        iSlot = iWord - Fix((iWord - 1) / 10) * 10
 
         Try
 
-            If (myColor(myCnt) = False) Then
+            If (myColor(iWord) = False) Then
                 '把背景表格变色
-                mySheet.Cells(myInt(myCnt), myF).value = 1
-                bN(myCnt1).ForeColor = Color.Red
-                bE(myCnt1).ForeColor = Color.Red
-                bC(myCnt1).ForeColor = Color.Red
+                mySheet.Cells(myInt(iWord), myF).value = 1
+                bN(iSlot).ForeColor = Color.Red
+                bE(iSlot).ForeColor = Color.Red
+                bC(iSlot).ForeColor = Color.Red
                 '写时间戳
-                mySheet.Cells(myInt(myCnt), dMo).value = Now
-                myColor(myCnt) = True
+                mySheet.Cells(myInt(iWord), dMo).value = Now
+                myColor(iWord) = True
             Else
 
                 ' With no stored date this default is above iMo, so the word can be cleared at
@@ -229,21 +227,21 @@ Public Class Form3
                 myDay = iMo + 1
 
                 '没有日期时间ok
-                If (myDate(myCnt) <> "") Then
-                    myDay = DetermineNumberofDays(DateTime.Parse(myDate(myCnt)))
+                If (myDate(iWord) <> "") Then
+                    myDay = DetermineNumberofDays(DateTime.Parse(myDate(iWord)))
                 End If
 
                 ' A red word stays red until at least iMo days have passed by
                 ' DetermineNumberofDays.
                 If (myDay >= iMo) Then
-                    mySheet.Cells(myInt(myCnt), myF).value = 0
-                    bN(myCnt1).ForeColor = Color.Blue
-                    bE(myCnt1).ForeColor = Color.Blue
-                    bC(myCnt1).ForeColor = Color.Blue
-                    mySheet.Cells(myInt(myCnt), dMo).value = ""
-                    myColor(myCnt) = False
+                    mySheet.Cells(myInt(iWord), myF).value = 0
+                    bN(iSlot).ForeColor = Color.Blue
+                    bE(iSlot).ForeColor = Color.Blue
+                    bC(iSlot).ForeColor = Color.Blue
+                    mySheet.Cells(myInt(iWord), dMo).value = ""
+                    myColor(iWord) = False
                 Else
-                    MsgBox("上次学习时间是" + myDate(myCnt) + ",在暂时记忆时间段内，不认为你会了哦！")
+                    MsgBox("上次学习时间是" + myDate(iWord) + ",在暂时记忆时间段内，不认为你会了哦！")
                 End If
 
             End If
@@ -299,21 +297,21 @@ Public Class Form3
         MyBase.WndProc(m)
     End Sub
     Private Sub bC_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim myCnt1 As Integer
-        Dim myCnt As Integer
+        Dim iSlot As Integer
+        Dim iWord As Integer
 
-        myCnt = sender.tag
+        iWord = sender.tag
         ' The meaning replaces the word on hover and stays until the next List_next10.
-        sender.text = myExpl(myCnt)  '显示答案
-        myCnt1 = myCnt - Fix((myCnt - 1) / 10) * 10
+        sender.text = myExpl(iWord)  '显示答案
+        iSlot = iWord - Fix((iWord - 1) / 10) * 10
 
         Try
             ' bC takes bE's colour, so an unknown word shown in SeaGreen turns Blue once revealed.
-            sender.ForeColor = bE(myCnt1).ForeColor
-            If bE(myCnt1).ForeColor = Color.Red Then
-                ToolTip1.SetToolTip(bC(myCnt1), "点击,如果会了!")
+            sender.ForeColor = bE(iSlot).ForeColor
+            If bE(iSlot).ForeColor = Color.Red Then
+                ToolTip1.SetToolTip(bC(iSlot), "点击,如果会了!")
             Else
-                ToolTip1.SetToolTip(bC(myCnt1), "点击,如果不会!")
+                ToolTip1.SetToolTip(bC(iSlot), "点击,如果不会!")
             End If
 
         Catch ex As Exception
@@ -364,11 +362,11 @@ Public Class Form3
 
     Private Sub pS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim nRc As Integer
-        Dim myCnt1 As Integer
-        Dim myCnt As Integer
-        myCnt = sender.Tag
+        Dim iSlot As Integer
+        Dim iWord As Integer
+        iWord = sender.Tag
         Try
-            nRc = PlaySound(myCnt)
+            nRc = PlaySound(iWord)
         Catch ex As Exception
 
         End Try
@@ -377,9 +375,9 @@ Public Class Form3
         ' the next page fill.
         If nRc = 0 Then
             
-            myCnt1 = myCnt - Fix((myCnt - 1) / 10) * 10
+            iSlot = iWord - Fix((iWord - 1) / 10) * 10
 
-            pS(myCnt1).Visible = False
+            pS(iSlot).Visible = False
 
         End If
 
